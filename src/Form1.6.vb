@@ -4,6 +4,7 @@ Imports System
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
+    Const vbText As CompareMethod = CompareMethod.Text
 
     ''' <summary>
     ''' Keeps a marked copy of a file being removed. It mirrors the source's folder path under

@@ -250,6 +250,9 @@ Partial Class Form1
         End If
     End Sub
 
+    ' The watchers that the start started, so that the pause can stop them.
+    Dim watchers As New List(Of FileSystemWatcher)
+
     Sub Multi_Difftracker_StartTracking(ByVal path)
         Dim watcher As New FileSystemWatcher()
         watcher.Path = path
@@ -268,6 +271,7 @@ Partial Class Form1
 
         ' Begin watching.
         watcher.EnableRaisingEvents = True
+        watchers.Add(watcher)
     End Sub
 
     Private Sub DiffTracker_RestoreWindow(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -276,7 +280,10 @@ Partial Class Form1
 
     Private Sub DiffTracker_PauseTracking(ByVal sender As System.Object, ByVal e As System.EventArgs)
         If TextBox1.Text.Length > 0 Then
-            FileSystemWatcher1.EnableRaisingEvents = False
+            For Each watcher As FileSystemWatcher In watchers
+                watcher.Dispose()
+            Next
+            watchers.Clear()
             Button1.Enabled = True
             Button2.Enabled = True
             TextBox1.Enabled = True
@@ -356,7 +363,7 @@ Partial Class Form1
         If TrackerStatus.Contains("P") = False Then
             ' There is no Exists check here because the file is already gone. Only paths recorded
             ' earlier are removed.
-            If Me.ListBox2.Items.Contains(str) = True Then
+            If Me.ListBox1.Items.Contains(str) = True Then
                 Me.ListBox1.Items.Remove(str)
                 Me.ListBox2.Items.Remove(str)
                 If Me.DataGridView1.InvokeRequired Then

@@ -14,7 +14,7 @@ Partial Friend Class Form1
 
         Select Case UCase(action)
             Case "CREATED"
-                DataGridView1.Rows.Add(action, location, Now)
+                icount = DataGridView1.Rows.Add(action, location, Now)
                 update_count(icount, UCase(action))
 
             Case "DELETED"
@@ -49,7 +49,7 @@ Partial Friend Class Form1
                 Next
                 ' No existing row was matched, so the change is logged as a new row.
                 If modified_done = 0 Then
-                    DataGridView1.Rows.Add(action, location, Now)
+                    icount = DataGridView1.Rows.Add(action, location, Now)
                     Dim IntResult As Integer = DataGridView1.Rows.GetLastRow(DataGridViewElementStates.None)
                     Dim Index As Integer = CInt(IntResult.ToString())
                     DataGridView1.Rows(Index - 1).DefaultCellStyle.BackColor = Color.GreenYellow

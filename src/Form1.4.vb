@@ -54,7 +54,7 @@ Partial Friend Class Form1
             If myFTP.ConnectToServer(ServerIP.Text, 21, FTP.ConnectionModes.Passive, ftp_user.Text, ftp_pass.Text) = True Then
                 TabPage8.Text = "DiffServer [Retriving file...]"
                 showmessage("Getting filelist...")
-                myFTP.SetWorkingDir("/difftracker")
+                myFTP.SetWorkingDir("/Difftracker")
                 getproject()
             Else
                 ' Multi-line server replies are joined with commas so they fit in one message.
@@ -231,7 +231,7 @@ Partial Friend Class Form1
                 ' example, "C:\proj\src\a\x.vb" with root "C:\proj" becomes "\src\a\x.vb", which
                 ' splits into "", "src", "a", "x.vb".
                 all = Replace(curr, TextBox1.Text, "")
-                subf = Split(all, "\", , CompareMethod.Text)
+                subf = Split(all, IO.Path.DirectorySeparatorChar, , CompareMethod.Text)
                 newpath = ""
                 ' Index 0 is empty and the last part is the file name, so only the middle parts
                 ' are folders. Each longer prefix ("src\", then "src\a\") is created in turn, so
@@ -242,7 +242,7 @@ Partial Friend Class Form1
                 Next
                 ' For "C:\p\x.vb", the last backslash is at 5 and pos becomes 6. Mid then takes 9
                 ' - 6 + 1 = 4 characters, giving "x.vb".
-                pos = InStrRev(curr, "\", , CompareMethod.Text)
+                pos = InStrRev(curr, IO.Path.DirectorySeparatorChar, , CompareMethod.Text)
                 If pos > 0 Then pos += 1
                 fn = Mid(curr, pos, Len(curr) - pos + 1)
                 showmessage("Transfering " & newpath & fn & "...")

@@ -65,7 +65,7 @@ Partial Friend Class Form1
                 ' Strips the tracked root so only the relative part is left, e.g.
                 ' "C:\proj\src\a.txt" with root "C:\proj" gives "\src\a.txt".
                 file_path = Replace(item, TextBox1.Text, "")
-                Dim path_ar = Split(file_path, "\")
+                Dim path_ar = Split(file_path, IO.Path.DirectorySeparatorChar)
                 disp_path = ""
                 ' Starting at 1 skips the empty piece before the leading "\", and stopping one
                 ' short of UBound drops the file name. So "\src\a.txt" gives disp_path "src\".
@@ -74,7 +74,7 @@ Partial Friend Class Form1
                 Next
                 ' Position of the last "\" in the full path. For "C:\proj\src\a.txt" that is 12,
                 ' so the name is taken from position 13 for 5 characters, giving "a.txt".
-                fn = InStrRev(CStr(item), "\")
+                fn = InStrRev(CStr(item), IO.Path.DirectorySeparatorChar)
 
                 ' CreateDirectory also creates any missing parent folders, which keeps the source
                 ' subfolder layout.
@@ -165,7 +165,7 @@ Partial Friend Class Form1
         If FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
             DiffstoreLocation.Text = FolderBrowserDialog1.SelectedPath.ToString()
             ' Both checkbox states are saved only together with a chosen folder.
-            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffStore_path", DiffstoreLocation.Text)
+            My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffStore_Path", DiffstoreLocation.Text)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffStore_FileVersioning", DS_FileVersioning.Checked)
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffStore_SafeDelete", DS_SaveDelete.Checked)
         End If

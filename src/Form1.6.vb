@@ -31,14 +31,14 @@ Partial Friend Class Form1
             ' e.g. "C:\src\a.c" becomes "C\src\a.c".
             target_dir = Replace(source_file, ":", "") 'First thing to go is the drive reference :
             ' Struct the folder only
-            targetdir = Split(target_dir, "\", -1, CompareMethod.Text)
+            targetdir = Split(target_dir, IO.Path.DirectorySeparatorChar, -1, CompareMethod.Text)
             target_folderonly = "" 'Continue to create only the sub folder structure
             ' Stops one element short so the file name is left out; "C\src\a.c" yields "C\src\".
             For i As Object = 0 To UBound(targetdir) - 1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, "\", -1, vbText)
+            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbText)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try
@@ -77,22 +77,17 @@ Partial Friend Class Form1
                     file_n = Difftracker_Version + ";" + Difftracker_Revision_Code + "1" + ";" + dat_str + ";D;" & sourcefile_ext & ";" & sourcefile_ext & ";" & Difftracker_File_Extension
 
                     Try
-                        If (File.Exists(sourcefile)) Then
-                            showmessage("SafeDelete " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
-                            ' The copy comes before the delete, so if the copy throws, the delete
-                            ' is skipped and the plain store copy stays. Overwrite is on, so a
-                            ' repeat within the same stamp replaces the earlier marked copy.
-                            File.Copy(source_file, targetfolder & "\" & target_folderonly & file_n, True)
-                            File.Delete(targetfolder & "\" & target_folderonly & sourcefile_ext)
-                            ' The item leaves the list only on success or skip. On failure it
-                            ' stays listed.
-                            ListBox2.Items.Remove(source_file)
-                            failed_status = "N"
-                            showmessage("Done!")
-                        Else
-                            showmessage("SKIP:" & sourcefile)
-                            ListBox2.Items.Remove(source_file)
-                        End If
+                        showmessage("SafeDelete " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
+                        ' The source is already gone, so the store copy is what is kept. The copy
+                        ' comes before the delete, so if the copy throws, the delete is skipped
+                        ' and the plain store copy stays. Overwrite is on, so a repeat within the
+                        ' same stamp replaces the earlier marked copy.
+                        File.Copy(targetfolder & "\" & target_folderonly & sourcefile_ext, targetfolder & "\" & target_folderonly & file_n, True)
+                        File.Delete(targetfolder & "\" & target_folderonly & sourcefile_ext)
+                        ' The item leaves the list only on success. On failure it stays listed.
+                        ListBox2.Items.Remove(source_file)
+                        failed_status = "N"
+                        showmessage("Done!")
                     Catch
                         showmessage("FAILED:" & sourcefile)
                         failed_status = "A"
@@ -142,13 +137,13 @@ Partial Friend Class Form1
             source_file = sourcefile
             target_dir = Replace(source_file, ":", "") 'First thing to go is the drive reference :
             ' Struct the folder only
-            targetdir = Split(target_dir, "\", -1, CompareMethod.Text)
+            targetdir = Split(target_dir, IO.Path.DirectorySeparatorChar, -1, CompareMethod.Text)
             target_folderonly = "" 'Continue to create only the sub folder structure
             For i As Object = 0 To UBound(targetdir) - 1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, "\", -1, vbText)
+            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbText)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try
@@ -304,7 +299,7 @@ Partial Friend Class Form1
         Difftracker_File_Extension = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffTracker_File_Extension", Nothing)
         ' Read the values from the registry
         Me.ServerIP.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "ServerIP", Nothing)
-        Me.ftp_user.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "username", Nothing)
+        Me.ftp_user.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Username", Nothing)
         Me.TextBox1.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "TrackPath", Nothing)
         Me.excludelist.Text = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Exclude_list", Nothing)
         exclude_ext = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Exclude_ext", Nothing)

@@ -50,7 +50,8 @@ Partial Friend Class Form1
                 ' No existing row was matched, so the change is logged as a new row.
                 If modified_done = 0 Then
                     icount = DataGridView1.Rows.Add(action, location, Now)
-                    Dim IntResult As Integer = DataGridView1.Rows.GetLastRow(DataGridViewElementStates.None)
+                    ' The last row, the new-row line: Mono's GetLastRow(None) matches no row and gives -1.
+                    Dim IntResult As Integer = DataGridView1.RowCount - 1
                     Dim Index As Integer = CInt(IntResult.ToString())
                     DataGridView1.Rows(Index - 1).DefaultCellStyle.BackColor = Color.GreenYellow
                     Application.DoEvents()
@@ -193,8 +194,12 @@ Partial Friend Class Form1
         ' Minimising hides the window and shows the tray icon instead; RestoreWindow reverses both
         ' steps.
         If Me.WindowState = FormWindowState.Minimized Then
-            Me.NotifyIcon1.Visible = True
-            Me.Hide()
+            ' Under Mono, RestoreWindow's Show raises Resize while the window still reads as
+            ' minimised; it is in the tray then, and is being brought back, not hidden again.
+            If Not Me.NotifyIcon1.Visible Then
+                Me.NotifyIcon1.Visible = True
+                Me.Hide()
+            End If
         Else
             Reposition_All_Elements()
 

@@ -94,13 +94,7 @@ Public Class DiffServerTests
 
     <Fact>
     Public Sub TransferUploadsTheTrackedFilesIntoANewOrAChosenVersion()
-        Dim dir As String = ProgramFixture.NewFolder()
-        Directory.CreateDirectory(Path.Combine(dir, "s1"))
-        Directory.CreateDirectory(Path.Combine(dir, "s2"))
-        p.StartTracking(dir)
-        Dim files As String() = {ProgramFixture.MakeFile(dir, "s1/a.c", "a"), ProgramFixture.MakeFile(dir, "s2/b.h", "b")}
-        Assert.True(p.Recorded(files(0)) And p.Recorded(files(1)))
-        p.OnUi(Sub() f.PauseTrackingToolStripMenuItem.PerformClick())
+        p.TrackedFiles("s1/a.c", "s2/b.h")
         Connect("secret")
         Dim version As String = Path.Combine(root, "projA", (Directory.GetDirectories(Path.Combine(root, "projA")).Length + 1).ToString())
 
@@ -112,8 +106,8 @@ Public Class DiffServerTests
                    End Sub)
             If chosen = "1" Then version = Path.Combine(root, "projA", "1")
             Assert.Equal("Transfer completed.", p.OnUi(Function() f.StatusStrip1.Items(1).Text))
-            Assert.Equal("a", File.ReadAllText(Path.Combine(version, "s1", "a.c")))
-            Assert.Equal("b", File.ReadAllText(Path.Combine(version, "s2", "b.h")))
+            Assert.Equal("a.c", File.ReadAllText(Path.Combine(version, "s1", "a.c")))
+            Assert.Equal("b.h", File.ReadAllText(Path.Combine(version, "s2", "b.h")))
         Next
     End Sub
 

@@ -138,6 +138,25 @@ Public Class ProgramFixture
              End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Tracks a new folder, makes the files (each holding its own name) one after the other until
+    ''' each is recorded, then pauses. Their subfolders are made before the start.
+    ''' </summary>
+    Public Function TrackedFiles(ByVal ParamArray names As String()) As String()
+        Dim dir As String = NewFolder()
+        For Each name As String In names
+            Directory.CreateDirectory(Path.GetDirectoryName(Path.Combine(dir, name)))
+        Next
+        StartTracking(dir)
+        Dim files As New List(Of String)
+        For Each name As String In names
+            files.Add(MakeFile(dir, name, Path.GetFileName(name)))
+            Assert.True(Recorded(files.Last()))
+        Next
+        OnUi(Sub() Form.PauseTrackingToolStripMenuItem.PerformClick())
+        Return files.ToArray()
+    End Function
+
     Public Function Recorded(ByVal file As String) As Boolean
         Return WaitUntil(Function() Form.ListBox1.Items.Contains(file))
     End Function

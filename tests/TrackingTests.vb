@@ -105,10 +105,17 @@ Public Class TrackingTests
         Dim dir As String = ProgramFixture.NewFolder()
         Dim store As String = ProgramFixture.NewFolder()
         p.OnUi(Sub()
-                   f.DiffstoreLocation.Text = store
+                   f.TabControl1.SelectedTab = f.TabPage2
+                   f.FolderBrowserDialog1.SelectedPath = store
+               End Sub)
+        p.Answering(Sub() f.Button4.PerformClick())
+        p.OnUi(Sub()
+                   f.DiffstoreLocation.Text = ""
+                   f.read_registry()
                    f.DS_FileVersioning.Checked = True
                    f.DS_SaveDelete.Checked = True
                End Sub)
+        Assert.Equal(store, p.OnUi(Function() f.DiffstoreLocation.Text))
         Directory.CreateDirectory(Path.Combine(dir, "s"))
         p.StartTracking(dir)
         Dim source As String = ProgramFixture.MakeFile(dir, "s/a.c", "one")
@@ -179,15 +186,7 @@ Public Class TrackingTests
 
     <Fact>
     Public Sub ActionsSaveCopyAndClearTheList()
-        Dim dir As String = ProgramFixture.NewFolder()
-        Directory.CreateDirectory(Path.Combine(dir, "s1"))
-        Directory.CreateDirectory(Path.Combine(dir, "s2"))
-        p.StartTracking(dir)
-        Dim files As String() = {ProgramFixture.MakeFile(dir, "s1/a.txt", "a"), Nothing}
-        Assert.True(p.Recorded(files(0)))
-        files(1) = ProgramFixture.MakeFile(dir, "s2/b.txt", "b")
-        Assert.True(p.Recorded(files(1)))
-        p.OnUi(Sub() f.PauseTrackingToolStripMenuItem.PerformClick())
+        Dim files As String() = p.TrackedFiles("s1/a.txt", "s2/b.txt")
 
         Dim list As String = Path.Combine(ProgramFixture.NewFolder(), "list.txt")
         p.OnUi(Sub() f.SaveFileDialog1.FileName = list)
@@ -197,8 +196,8 @@ Public Class TrackingTests
         Dim target As String = ProgramFixture.NewFolder()
         p.OnUi(Sub() f.FolderBrowserDialog1.SelectedPath = target)
         p.Answering(Sub() f.CopyFilesToolStripMenuItem.PerformClick())
-        Assert.Equal("a", File.ReadAllText(Path.Combine(target, "s1/a.txt")))
-        Assert.Equal("b", File.ReadAllText(Path.Combine(target, "s2/b.txt")))
+        Assert.Equal("a.txt", File.ReadAllText(Path.Combine(target, "s1/a.txt")))
+        Assert.Equal("b.txt", File.ReadAllText(Path.Combine(target, "s2/b.txt")))
 
         p.OnUi(Sub() f.ClearListToolStripMenuItem.PerformClick())
         Assert.Equal({0, 1}, p.OnUi(Function() {f.ListBox1.Items.Count, f.DataGridView1.Rows.Count}))

@@ -56,18 +56,7 @@ Public Class ProgramFixture
     ''' </summary>
     Public Function OnUi(Of T)(ByVal f As Func(Of T)) As T
         Dim result As T
-        Dim err As Exception = Nothing
-        Dim done As New ManualResetEventSlim()
-        steps.Enqueue(Sub()
-                          Try
-                              result = f()
-                          Catch ex As Exception
-                              err = ex
-                          End Try
-                          done.Set()
-                      End Sub)
-        If Not done.Wait(60000) Then Throw New TimeoutException("the step did not end")
-        If err IsNot Nothing Then Throw New Exception("the step failed", err)
+        If Not Post(Sub() result = f())(60000) Then Throw New TimeoutException("the step did not end")
         Return result
     End Function
 
@@ -93,6 +82,23 @@ Public Class ProgramFixture
     ''' file choosers, message boxes) with the dialog's accept button, as a user would.
     ''' </summary>
     Public Sub Answering(ByVal stepAction As Action)
+        Dim ended As Func(Of Integer, Boolean) = Post(stepAction)
+        Dim until As Date = Now.AddSeconds(30)
+        Do Until ended(300)
+            If Now > until Then Throw New TimeoutException("the step did not end")
+            Form.Invoke(Sub()
+                            For Each f As Form In Application.OpenForms
+                                If f.Modal AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Exit For
+                            Next
+                        End Sub)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Queues a step for the form's thread. The returned wait is True once the step has run
+    ''' (rethrowing what it threw), False if it has not within the milliseconds given.
+    ''' </summary>
+    Private Function Post(ByVal stepAction As Action) As Func(Of Integer, Boolean)
         Dim done As New ManualResetEventSlim()
         Dim err As Exception = Nothing
         steps.Enqueue(Sub()
@@ -103,17 +109,12 @@ Public Class ProgramFixture
                           End Try
                           done.Set()
                       End Sub)
-        Dim until As Date = Now.AddSeconds(30)
-        Do Until done.Wait(300)
-            If Now > until Then Throw New TimeoutException("the step did not end")
-            Form.Invoke(Sub()
-                            For Each f As Form In Application.OpenForms
-                                If f.Modal AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Exit For
-                            Next
-                        End Sub)
-        Loop
-        If err IsNot Nothing Then Throw New Exception("the step failed", err)
-    End Sub
+        Return Function(ms)
+                   If Not done.Wait(ms) Then Return False
+                   If err IsNot Nothing Then Throw New Exception("the step failed", err)
+                   Return True
+               End Function
+    End Function
 
     ''' <summary>Pauses tracking and empties the lists and the grid, so a test starts quiet.</summary>
     Public Sub Reset()

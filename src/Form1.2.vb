@@ -258,9 +258,9 @@ Partial Class Form1
         watcher.Path = path
         ' Subfolders of each chosen path raise events too.
         watcher.IncludeSubdirectories = True
-        ' Watch for changes in LastAccess and LastWrite times, and
-        ' in file names.
-        watcher.NotifyFilter = NotifyFilters.LastAccess Or NotifyFilters.LastWrite _
+        ' Watch for changes in LastWrite times and in file names. A read of a file is not a
+        ' change, and the program reads the files it copies.
+        watcher.NotifyFilter = NotifyFilters.LastWrite _
            Or NotifyFilters.FileName
 
         ' Add event handlers.

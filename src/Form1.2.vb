@@ -262,6 +262,8 @@ Partial Class Form1
         ' change, and the program reads the files it copies.
         watcher.NotifyFilter = NotifyFilters.LastWrite _
            Or NotifyFilters.FileName
+        ' The handlers run one at a time on the form's thread.
+        watcher.SynchronizingObject = Me
 
         ' Add event handlers.
         AddHandler watcher.Changed, AddressOf OnChanged
@@ -340,8 +342,8 @@ Partial Class Form1
                 If Me.ListBox2.Items.Contains(str) = False Then
                     Me.ListBox1.Items.Add(str)
                     Me.ListBox2.Items.Add(str)
-                    ' Watcher events arrive on a worker thread, so grid and file list updates are
-                    ' marshalled to the UI thread through Invoke.
+                    ' A watcher without a SynchronizingObject raises its events on a worker thread;
+                    ' there, grid and file list updates are marshalled to the UI thread through Invoke.
                     If Me.DataGridView1.InvokeRequired Then
                         Dim d As New update_gridCallback(AddressOf update_grid)
                         Me.Invoke(d, New Object() {"Created", str, ""})

@@ -214,6 +214,7 @@ Partial Friend Class Form1
                     If (File.Exists(sourcefile)) Then
                         File.Copy(sourcefile, targetfolder & "\" & target_folderonly & sourcefile_ext, True)
                         showmessage("Copying " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
+                        ListBox2.Items.Remove(source_file)
                     Else
                         showmessage("SKIP:" & sourcefile)
                         ListBox2.Items.Remove(source_file)

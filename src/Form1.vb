@@ -9,7 +9,7 @@ Partial Friend Class Form1
     ''' its events from the start.
     ''' </summary>
     Private WithEvents myFTP As New KFTP.FTP
-    Public Shared datePatt As String = "dd-mm-yyyy hh-mm-ss"
+    Public Shared datePatt As String = "dd-MM-yyyy hh-mm-ss"
     Dim TrackerStatus As String = ""
     Dim socket_cmd As String = ""
     Dim exclude_ext As String = "1"

@@ -36,10 +36,10 @@ Partial Friend Class Form1
     Dim failed_counter = 0
     Dim failed_status As Object = "N"
     ''' <summary>
-    ''' These Object fields start as Nothing and are late bound. Arithmetic or comparisons on them
-    ''' before assignment act on Nothing, not on zero or False.
+    ''' These Object fields are late bound. The four counts start at 0, as the tab texts do;
+    ''' diffstore_enabled starts as Nothing.
     ''' </summary>
-    Dim c_cnt, d_cnt, m_cnt, r_cnt, diffstore_enabled As Object
+    Dim c_cnt As Object = 0, d_cnt As Object = 0, m_cnt As Object = 0, r_cnt As Object = 0, diffstore_enabled As Object
     Friend WithEvents FolderBrowserDialog1 As System.Windows.Forms.FolderBrowserDialog
     Dim version_number As String = My.Application.Info.Version.Major.ToString & "." & My.Application.Info.Version.Minor.ToString _
                          & "." & My.Application.Info.Version.MajorRevision.ToString & "." & My.Application.Info.Version.MinorRevision.ToString

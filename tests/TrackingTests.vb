@@ -19,8 +19,9 @@ Public Class TrackingTests
         Return Nothing
     End Function
 
-    Private Function Counts() As Integer()
-        Return p.OnUi(Function() {CInt(Val(f.TabPage3.Text)), CInt(Val(f.TabPage4.Text)), CInt(Val(f.TabPage5.Text)), CInt(Val(f.TabPage6.Text))})
+    ''' <summary>The tab texts, their counts raised by added.</summary>
+    Private Function Counts(Optional ByVal added As Integer = 0) As String()
+        Return p.OnUi(Function() {f.TabPage3.Text, f.TabPage4.Text, f.TabPage5.Text, f.TabPage6.Text}).Select(Function(t) (CInt(t.Split(":"c)(0)) + added) & ":" & t.Split(":"c)(1)).ToArray()
     End Function
 
     Private Sub Enter(ByVal box As Control)
@@ -32,11 +33,13 @@ Public Class TrackingTests
         Dim dir As String = ProgramFixture.NewFolder()
         Dim old As String = ProgramFixture.MakeFile(dir, "m.txt")
         ProgramFixture.MakeFile(dir, "r2.txt")
-        Dim before As Integer() = Counts()
+        Dim expected As String() = Counts(1)
         p.StartTracking(dir)
 
         ProgramFixture.MakeFile(dir, "c.txt")
         Assert.True(p.WaitUntil(Function() Row(".../c.txt") = "Created/0"), "step 1")
+        ' No other test renames, so no rename is counted yet.
+        Assert.Equal("0:Renamed", p.OnUi(Function() f.TabPage6.Text))
         File.AppendAllText(old, "more")
         Assert.True(p.WaitUntil(Function() Row(".../m.txt") = "Modified/GreenYellow"), "step 2")
         Assert.True(p.Recorded(ProgramFixture.MakeFile(dir, "r.txt")), "step 3")
@@ -50,8 +53,18 @@ Public Class TrackingTests
         File.Delete(d)
         Assert.True(p.WaitUntil(Function() Row(".../d.txt") = "Deleted/Red"), "step 6")
 
-        Assert.Equal({before(0) + 1, before(1) + 1, before(2) + 1, before(3) + 1}, Counts())
+        Assert.Equal(expected, Counts())
         Assert.Equal("Transfer Queue : 3", p.OnUi(Function() f.Label1.Text))
+
+        ' Written in place, a new file raises a creation and a change: it joins the queue once.
+        ' The files are written apart, so that each one's two events reach the program together.
+        For i As Integer = 1 To 5
+            File.WriteAllText(Path.Combine(dir, i & ".txt"), "x")
+            Threading.Thread.Sleep(100)
+        Next
+        Assert.True(p.WaitUntil(Function() f.ListBox2.Items.Count >= 8), "step 7")
+        Threading.Thread.Sleep(1000)
+        Assert.Equal("Transfer Queue : 8", p.OnUi(Function() f.Label1.Text))
     End Sub
 
     <Fact>
@@ -120,12 +133,18 @@ Public Class TrackingTests
         p.StartTracking(dir)
         Dim source As String = ProgramFixture.MakeFile(dir, "s/a.c", "one")
         Dim copy As String = store & source
-        Assert.True(p.WaitUntil(Function() File.Exists(copy) AndAlso f.ListBox2.Items.Count = 0))
-        Threading.Thread.Sleep(1100)
-        File.WriteAllText(source, "two")
-        Assert.True(p.WaitUntil(Function() File.ReadAllText(copy) = "two"))
         Dim folder As String = Path.GetDirectoryName(copy)
-        Assert.Contains(Directory.GetFiles(folder, "*;M;a.c;*"), Function(m) File.ReadAllText(m) = "one")
+        ' Stored once: the copy's own read of the file queues nothing, and a new file gets no "M" copy.
+        Assert.True(p.WaitUntil(Function() File.Exists(copy) AndAlso f.ListBox2.Items.Count = 0))
+        Threading.Thread.Sleep(1500)
+        Assert.Equal(0, p.OnUi(Function() f.ListBox2.Items.Count))
+        Assert.Empty(Directory.GetFiles(folder, "*;M;*"))
+        File.WriteAllText(source, "two")
+        Assert.True(p.WaitUntil(Function() File.ReadAllText(copy) = "two" AndAlso f.ListBox2.Items.Count = 0))
+        Threading.Thread.Sleep(1500)
+        Dim version As String = Assert.Single(Directory.GetFiles(folder, "*;M;a.c;*"))
+        Assert.Equal("one", File.ReadAllText(version))
+        Assert.Contains(";" & Now.ToString("dd-MM-yyyy") & ";", version)
 
         File.Delete(source)
         Assert.True(p.WaitUntil(Function() Not File.Exists(copy)))

@@ -159,11 +159,10 @@ Partial Class Form1
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        SaveFileDialog1.ShowDialog()
         Dim x
         Dim filepath As Object
         Dim file As System.IO.StreamWriter
-        If SaveFileDialog1.FileName.ToString.Length > 0 Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog1.FileName.ToString.Length > 0 Then
             filepath = SaveFileDialog1.FileName.ToString
             file = System.IO.File.CreateText(filepath)
             ' Writes one path per line, in the order the files were first recorded. CreateText
@@ -178,8 +177,7 @@ Partial Class Form1
 
     Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
             Me.TextBox1.Text = FolderBrowserDialog1.SelectedPath.ToString
         End If
 

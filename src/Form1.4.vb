@@ -128,11 +128,10 @@ Partial Friend Class Form1
 
         all = ""
         curr = ""
-        Dim j As String
+        Dim j As String = ""
         Dim t As Integer = 0
         Dim ct As Integer = 0
-        FolderBrowserDialog1.ShowDialog()
-        j = FolderBrowserDialog1.SelectedPath.ToString
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then j = FolderBrowserDialog1.SelectedPath.ToString
 
         If j <> "" Then
             ToolStripProgressBar1.Maximum = ListBox1.Items.Count - 1

@@ -13,9 +13,7 @@ Partial Friend Class Form1
         Dim i
         Dim fspath
 
-        SaveFileDialog1.ShowDialog()
-
-        If SaveFileDialog1.FileName.ToString.Length > 0 Then
+        If SaveFileDialog1.ShowDialog() = DialogResult.OK AndAlso SaveFileDialog1.FileName.ToString.Length > 0 Then
             fspath = SaveFileDialog1.FileName.ToString
             ' CreateText replaces any existing file at this path.
             myFile = IO.File.CreateText(fspath)
@@ -49,8 +47,8 @@ Partial Friend Class Form1
         file_path = ""
         copied_items = 0
 
-        FolderBrowserDialog1.ShowDialog()
-        Dim outputpath = FolderBrowserDialog1.SelectedPath.ToString
+        Dim outputpath = ""
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then outputpath = FolderBrowserDialog1.SelectedPath.ToString
 
         If outputpath <> "" Then
 
@@ -105,8 +103,7 @@ Partial Friend Class Form1
     End Sub
 
     Private Sub BrowsePathToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BrowsePathToolStripMenuItem.Click
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
             TextBox1.Text = FolderBrowserDialog1.SelectedPath.ToString()
             ' Keeps the menu text box in step with the tracked path.
             ToolStripTextBox4.Text = FolderBrowserDialog1.SelectedPath.ToString()
@@ -161,8 +158,7 @@ Partial Friend Class Form1
     End Function
 
     Private Sub Button4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        FolderBrowserDialog1.ShowDialog()
-        If FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
+        If FolderBrowserDialog1.ShowDialog() = DialogResult.OK AndAlso FolderBrowserDialog1.SelectedPath.ToString.Length > 0 Then
             DiffstoreLocation.Text = FolderBrowserDialog1.SelectedPath.ToString()
             ' Both checkbox states are saved only together with a chosen folder.
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "DiffStore_Path", DiffstoreLocation.Text)

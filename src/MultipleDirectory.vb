@@ -52,8 +52,8 @@ Public Class MultipleDirectory
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Form1.FolderBrowserDialog1.ShowDialog()
-        Dim folder_dir As String = Form1.FolderBrowserDialog1.SelectedPath.ToString
+        Dim folder_dir As String = ""
+        If Form1.FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then folder_dir = Form1.FolderBrowserDialog1.SelectedPath.ToString
         ' An empty SelectedPath adds nothing, and a path already listed is not added twice.
         If folder_dir.Length > 0 Then
             If CheckedListBox1.Items.Contains(folder_dir) = False Then

@@ -79,16 +79,18 @@ Public Class ProgramFixture
 
     ''' <summary>
     ''' Runs a step on the form's thread and answers each modal dialog that it opens (folder and
-    ''' file choosers, message boxes) with the dialog's accept button, as a user would.
+    ''' file choosers, message boxes) with the dialog's accept button, or its cancel button, as a
+    ''' user would.
     ''' </summary>
-    Public Sub Answering(ByVal stepAction As Action)
+    Public Sub Answering(ByVal stepAction As Action, Optional ByVal accept As Boolean = True)
         Dim ended As Func(Of Integer, Boolean) = Post(stepAction)
         Dim until As Date = Now.AddSeconds(30)
         Do Until ended(300)
             If Now > until Then Throw New TimeoutException("the step did not end")
             Form.Invoke(Sub()
                             For Each f As Form In Application.OpenForms
-                                If f.Modal AndAlso f.AcceptButton IsNot Nothing Then f.AcceptButton.PerformClick() : Exit For
+                                Dim answer As IButtonControl = If(accept OrElse f.CancelButton Is Nothing, f.AcceptButton, f.CancelButton)
+                                If f.Modal AndAlso answer IsNot Nothing Then answer.PerformClick() : Exit For
                             Next
                         End Sub)
         Loop

@@ -122,8 +122,10 @@ Public Class TrackingTests
                    f.FolderBrowserDialog1.SelectedPath = store
                End Sub)
         p.Answering(Sub() f.Button4.PerformClick())
+        p.OnUi(Sub() f.DiffstoreLocation.Text = "")
+        p.Answering(Sub() f.Button4.PerformClick(), False)
+        Assert.Equal("", p.OnUi(Function() f.DiffstoreLocation.Text))
         p.OnUi(Sub()
-                   f.DiffstoreLocation.Text = ""
                    f.read_registry()
                    f.DS_FileVersioning.Checked = True
                    f.DS_SaveDelete.Checked = True
@@ -183,6 +185,9 @@ Public Class TrackingTests
                    f.ToolStripTextBox4.Text = a
                    Enter(f.ToolStripTextBox4.TextBox)
                End Sub)
+        ' A cancelled Browse leaves the path as it is.
+        p.Answering(Sub() f.BrowsePathToolStripMenuItem.PerformClick(), False)
+        p.Answering(Sub() f.Button2.PerformClick(), False)
         Assert.Equal(a & ";", p.OnUi(Function() f.TextBox1.Text))
 
         p.OnUi(Sub() f.Button1.PerformClick())
@@ -194,8 +199,10 @@ Public Class TrackingTests
         p.OnUi(Sub()
                    dialog.CheckedListBox1.SetItemChecked(2, True)
                    dialog.Button2.PerformClick()
-                   dialog.Button3.PerformClick()
                End Sub)
+        ' A cancelled Add New adds nothing, not even the folder removed.
+        p.Answering(Sub() dialog.Button1.PerformClick(), False)
+        p.OnUi(Sub() dialog.Button3.PerformClick())
         Assert.Equal(a & ";" & b & ";", p.OnUi(Function() f.TextBox1.Text))
 
         p.OnUi(Sub() f.StartTrackingToolStripMenuItem.PerformClick())
@@ -211,12 +218,19 @@ Public Class TrackingTests
         p.OnUi(Sub() f.SaveFileDialog1.FileName = list)
         p.Answering(Sub() f.SaveListToolStripMenuItem.PerformClick())
         Assert.Equal(files, File.ReadAllLines(list))
+        ' Cancelled, Save List writes nothing, not even to the file chosen before.
+        File.WriteAllText(list, "kept")
+        p.Answering(Sub() f.SaveListToolStripMenuItem.PerformClick(), False)
+        Assert.Equal("kept", File.ReadAllText(list))
 
         Dim target As String = ProgramFixture.NewFolder()
         p.OnUi(Sub() f.FolderBrowserDialog1.SelectedPath = target)
         p.Answering(Sub() f.CopyFilesToolStripMenuItem.PerformClick())
         Assert.Equal("a.txt", File.ReadAllText(Path.Combine(target, "s1/a.txt")))
         Assert.Equal("b.txt", File.ReadAllText(Path.Combine(target, "s2/b.txt")))
+        Directory.Delete(target, True)
+        p.Answering(Sub() f.CopyFilesToolStripMenuItem.PerformClick(), False)
+        Assert.False(Directory.Exists(target))
 
         p.OnUi(Sub() f.ClearListToolStripMenuItem.PerformClick())
         Assert.Equal({0, 1}, p.OnUi(Function() {f.ListBox1.Items.Count, f.DataGridView1.Rows.Count}))

@@ -44,7 +44,7 @@ Partial Class Form1
 
             If RadioButton3.Checked = True Then
                 Dim exapp
-                exapp = Split(exclude_app.Text, ";")
+                exapp = Split(pad_semicolon(exclude_app.Text), ";")
                 Try
                     ' Empty text makes the start index -1 and Substring throws. The empty Catch
                     ' leaves the text unchanged in that case.
@@ -54,9 +54,8 @@ Partial Class Form1
                 Catch
                 End Try
 
-                ' The loop stops at UBound - 1 because the list is expected to end with ";", which
-                ' leaves an empty last element. The ";" appended just above only takes effect on
-                ' the next call, since exapp was split before it was added.
+                ' The loop stops at UBound - 1 because the list was split with a ";" at its end,
+                ' which leaves an empty last element.
                 For x = 0 To UBound(exapp) - 1
                     running = System.Diagnostics.Process.GetProcessesByName(exapp(x))
                     If running.Length <> 0 Then
@@ -73,7 +72,7 @@ Partial Class Form1
             If filestr <> "" Then
                 Dim excludefiles
                 Dim ext As String
-                excludefiles = Split(excludelist.Text, ";")
+                excludefiles = Split(pad_semicolon(excludelist.Text), ";")
                 ' An empty list splits into one element with UBound 0, so this check also keeps
                 ' the Substring below from running on empty text, where Len - 1 would be -1.
                 If UBound(excludefiles) <> 0 Then
@@ -81,14 +80,14 @@ Partial Class Form1
                         excludelist.Text = excludelist.Text + ";"
                     End If
                     For x = 0 To UBound(excludefiles) - 1
-                        ext = excludefiles(x).ToString.Substring(0, 2)
+                        ext = Mid(excludefiles(x).ToString, 1, 2)
                         a = getext(excludefiles(x).ToString)
                         If ext = "*." Then
                             ' This is a substring search of the file's extension inside the
                             ' entry's extension, not an equality test. With "*.obj", a file
                             ' "x.obj" matches, and so does "x.o", because ".o" occurs inside
-                            ' ".obj".
-                            If InStrRev(a, getext(filestr)) <> 0 Then
+                            ' ".obj". A file with no extension matches no entry.
+                            If getext(filestr) <> "" AndAlso InStrRev(a, getext(filestr)) <> 0 Then
                                 TrackerStatus = "P"
                             End If
                         End If
@@ -102,19 +101,19 @@ Partial Class Form1
                 Dim permitfiles
                 Dim ext As String
                 Dim b As String
-                permitfiles = Split(permitlist.Text, ";")
+                permitfiles = Split(pad_semicolon(permitlist.Text), ";")
                 If UBound(permitfiles) <> 0 Then
                     If permitlist.Text.Substring(Len(permitlist.Text) - 1, 1) <> ";" Then
                         permitlist.Text = permitlist.Text + ";"
                     End If
                     For x = 0 To UBound(permitfiles) - 1
-                        ext = permitfiles(x).ToString.Substring(0, 2)
+                        ext = Mid(permitfiles(x).ToString, 1, 2)
                         b = getext(permitfiles(x).ToString)
                         If ext = "*." Then
                             ' The permit pass runs after the process check and the exclude pass,
                             ' so a matching permit entry sets "R" again and wins over both a
                             ' running build process and an exclude match.
-                            If InStrRev(b, getext(filestr)) <> 0 Then
+                            If getext(filestr) <> "" AndAlso InStrRev(b, getext(filestr)) <> 0 Then
                                 TrackerStatus = "R"
                             End If
                         End If

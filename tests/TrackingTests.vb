@@ -70,7 +70,8 @@ Public Class TrackingTests
     <Fact>
     Public Sub FiltersSkipExcludedFilesAndAppsAndPermitsWin()
         Dim dir As String = ProgramFixture.NewFolder()
-        p.OnUi(Sub() f.excludelist.Text = "*.tmp;*.c;")
+        ' A doubled ";" leaves an empty entry, which is passed over.
+        p.OnUi(Sub() f.excludelist.Text = "*.tmp;;*.c;")
         p.StartTracking(dir)
         Dim skipped As String = ProgramFixture.MakeFile(dir, "x.tmp")
         Assert.True(p.Recorded(ProgramFixture.MakeFile(dir, "y.c")))
@@ -79,16 +80,30 @@ Public Class TrackingTests
         p.OnUi(Sub() f.PauseTrackingToolStripMenuItem.PerformClick())
         p.OnUi(Sub()
                    f.RadioButton3.Checked = True
-                   f.exclude_app.Text = "sleep;"
+                   f.exclude_app.Text = "sleep"
                End Sub)
+        Dim noext As String = Nothing
         Using app As Process = Process.Start("sleep", "30")
             p.StartTracking(dir)
             skipped = ProgramFixture.MakeFile(dir, "z.txt")
+            ' A file with no extension matches no permit entry.
+            noext = ProgramFixture.MakeFile(dir, "z")
             Threading.Thread.Sleep(1500)
             app.Kill()
             app.WaitForExit()
         End Using
         Assert.True(p.Recorded(ProgramFixture.MakeFile(dir, "w.txt")))
+        Assert.False(p.OnUi(Function() f.ListBox1.Items.Contains(skipped) OrElse f.ListBox1.Items.Contains(noext)))
+
+        ' One exclude entry with no ";" counts, and a file with no extension matches no entry.
+        p.OnUi(Sub()
+                   f.PauseTrackingToolStripMenuItem.PerformClick()
+                   f.excludelist.Text = "*.tmp"
+                   f.permitlist.Text = ""
+               End Sub)
+        p.StartTracking(dir)
+        skipped = ProgramFixture.MakeFile(dir, "v.tmp")
+        Assert.True(p.Recorded(ProgramFixture.MakeFile(dir, "v")))
         Assert.False(p.OnUi(Function() f.ListBox1.Items.Contains(skipped)))
 
         p.OnUi(Sub()

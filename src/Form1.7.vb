@@ -23,13 +23,12 @@ Partial Class Form1
         ' if the queue count increase then Transfer
         ' if the queue count is not increasing then process with lucid mode
         GetServiceStatus()
-        ' new_queue is the last index, so an empty queue gives -1 and two items give 1. Because
-        ' old_queue takes this value at the end of every tick, an empty tick leaves -1 behind and
-        ' the next tick re-seeds from it.
+        ' new_queue is the last index, so an empty queue gives -1 and two items give 1.
+        ' old_queue takes this value at the end of every tick, so a file that joins an empty
+        ' queue reads as growth and waits one tick.
         new_queue = ListBox2.Items.Count - 1
-        ' Seeding from the current count makes the first tick after -1 read as "no growth", so
-        ' that tick can already transfer.
-        If old_queue = -1 Then old_queue = new_queue ' init
+        ' Seeded only on the first tick.
+        If old_queue Is Nothing Then old_queue = new_queue ' init
 
         ' if the old queue is not equal with the new queue
         ' then the file pool are increased and will be transfered
@@ -51,8 +50,7 @@ Partial Class Form1
         If TrackerStatus = oldTrackerStatus Then TrackerStatus = "I"
         oldTrackerStatus = TrackerStatus
         old_queue = new_queue
-        ' This must run after old_queue is updated, so an empty queue still leaves -1 for the
-        ' seeding check on the next tick.
+        ' This runs after old_queue is updated, so an empty queue leaves -1 for the next tick.
         If ListBox2.Items.Count = 0 Then ' file queue is emtpy
             If TrackerStatus = "T" Then TrackerStatus = "I"
             Exit Sub

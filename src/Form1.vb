@@ -9,7 +9,7 @@ Partial Friend Class Form1
     ''' its events from the start.
     ''' </summary>
     Private WithEvents myFTP As New KFTP.FTP
-    Public Shared datePatt As String = "dd-MM-yyyy hh-mm-ss"
+    Public Shared datePatt As String = "dd-MM-yyyy HH-mm-ss"
     Dim TrackerStatus As String = ""
     Dim socket_cmd As String = ""
     Dim exclude_ext As String = "1"
@@ -28,7 +28,7 @@ Partial Friend Class Form1
     Dim log_height = 0
     Dim log_on As Object = False
     Dim transfer_status As String = ""
-    Dim old_queue = -1
+    Dim old_queue = Nothing
     Dim new_queue = -1
     Dim Global_Tracking_Status As String = "P"
     Dim tracking_caption = "NOT STARTED"

@@ -148,9 +148,15 @@ Public Class TrackingTests
         Assert.Equal(store, p.OnUi(Function() f.DiffstoreLocation.Text))
         Directory.CreateDirectory(Path.Combine(dir, "s"))
         p.StartTracking(dir)
+        p.OnUi(Sub() f.Timer1.Stop())
         Dim source As String = ProgramFixture.MakeFile(dir, "s/a.c", "one")
         Dim copy As String = store & source
         Dim folder As String = Path.GetDirectoryName(copy)
+        ' A file that joins an empty queue is copied once the queue has held for one tick.
+        Assert.True(p.WaitUntil(Function() f.ListBox2.Items.Count = 1))
+        p.OnUi(Sub() GetType(Timer).GetMethod("OnTick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.Timer1, {EventArgs.Empty}))
+        Assert.False(File.Exists(copy))
+        p.OnUi(Sub() f.Timer1.Start())
         ' Stored once: the copy's own read of the file queues nothing, and a new file gets no "M" copy.
         Assert.True(p.WaitUntil(Function() File.Exists(copy) AndAlso f.ListBox2.Items.Count = 0))
         Threading.Thread.Sleep(1500)
@@ -161,7 +167,7 @@ Public Class TrackingTests
         Threading.Thread.Sleep(1500)
         Dim version As String = Assert.Single(Directory.GetFiles(folder, "*;M;a.c;*"))
         Assert.Equal("one", File.ReadAllText(version))
-        Assert.Contains(";" & Now.ToString("dd-MM-yyyy") & ";", version)
+        Assert.Contains(";" & Now.ToString("dd-MM-yyyy;HH-"), version)
 
         File.Delete(source)
         Assert.True(p.WaitUntil(Function() Not File.Exists(copy)))

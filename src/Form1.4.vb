@@ -189,17 +189,17 @@ Partial Friend Class Form1
         Dim fn As Object
         all = ""
         curr = ""
-        Dim proj As String
+        Dim proj As String = ""
         Dim ver As String = ".."
         Dim t As Integer = 0
         Dim ct As Integer = 0
         ' SelectedItem is Nothing when no entry is picked. The Catch then sets ver to "..", which
-        ' forces a new version folder.
+        ' forces a new version folder in the project picked.
         Try
             proj = ComboBox1.SelectedItem.ToString
             ver = ComboBox2.SelectedItem.ToString
         Catch ex As Exception
-            proj = "" : ver = ".."
+            ver = ".."
         End Try
         ' A new version folder is named after the number of entries in ComboBox2. With 3 entries,
         ' the folder is "3".
@@ -207,10 +207,11 @@ Partial Friend Class Form1
             Dim chkver As Integer
             chkver = ComboBox2.Items.Count
             ver = chkver.ToString
-            ' This path is relative, so it assumes the working directory is still the root folder
-            ' that ComboBox1_SelectedIndexChanged returns to.
-            myFTP.SetWorkingDir(proj & "/")
+            ' The working directory may be the version folder of an earlier transfer. The new
+            ' version joins the list, so the next new one counts one more.
+            myFTP.SetWorkingDir("/Difftracker/" & proj & "/")
             myFTP.CreateDirectory(ver)
+            ComboBox2.Items.Add(ver)
         End If
         myFTP.SetWorkingDir("/Difftracker/" & proj & "/" & ver & "/")
         t = ListBox1.Items.Count

@@ -96,15 +96,17 @@ Public Class DiffServerTests
     Public Sub TransferUploadsTheTrackedFilesIntoANewOrAChosenVersion()
         p.TrackedFiles("s1/a.c", "s2/b.h")
         Connect("secret")
-        Dim version As String = Path.Combine(root, "projA", (Directory.GetDirectories(Path.Combine(root, "projA")).Length + 1).ToString())
+        Dim next_version As Integer = Directory.GetDirectories(Path.Combine(root, "projA")).Length + 1
 
-        For Each chosen As String In {"..", "1"}
+        ' No version chosen makes a new one in the project, as ".." does, each time anew.
+        For Each chosen As String In {Nothing, "..", "1"}
             p.OnUi(Sub()
                        f.ComboBox1.SelectedItem = "projA"
                        f.ComboBox2.SelectedItem = chosen
                        f.Button7.PerformClick()
                    End Sub)
-            If chosen = "1" Then version = Path.Combine(root, "projA", "1")
+            Dim version As String = Path.Combine(root, "projA", If(chosen = "1", "1", next_version.ToString()))
+            next_version += 1
             Assert.Equal("Transfer completed.", p.OnUi(Function() f.StatusStrip1.Items(1).Text))
             Assert.Equal("a.c", File.ReadAllText(Path.Combine(version, "s1", "a.c")))
             Assert.Equal("b.h", File.ReadAllText(Path.Combine(version, "s2", "b.h")))

@@ -12,6 +12,7 @@ Public NotInheritable Class SplashScreen1
 
         'Application title
         If My.Application.Info.Title <> "" Then
+            ApplicationTitle.Text = My.Application.Info.Title
         Else
             ' Only when the assembly title is empty does the label get the assembly name without
             ' its extension.

@@ -4,7 +4,6 @@ Imports System
 Partial Friend Class Form1
     Inherits System.Windows.Forms.Form
 
-    Const vbText As CompareMethod = CompareMethod.Text
 
     ''' <summary>
     ''' Keeps a marked copy of a file being removed. It mirrors the source's folder path under
@@ -38,7 +37,7 @@ Partial Friend Class Form1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbText)
+            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try
@@ -143,7 +142,7 @@ Partial Friend Class Form1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbText)
+            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try

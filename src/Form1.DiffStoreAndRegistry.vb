@@ -16,12 +16,10 @@ Partial Friend Class Form1
         Dim sourcefile_file
         Dim sourcefile_ext
         Dim source_file
-        Dim go_out As Integer
         Dim targetdir
 
         target_folderonly = ""
         target_dir = ""
-        go_out = 0
         If (targetfolder <> "") Then
             ToolStripProgressBar1.Maximum = 100
             ToolStripProgressBar1.Value = 0
@@ -124,12 +122,10 @@ Partial Friend Class Form1
         Dim sourcefile_file
         Dim sourcefile_ext
         Dim source_file
-        Dim go_out As Integer
         Dim targetdir
 
         target_folderonly = ""
         target_dir = ""
-        go_out = 0
         If (targetfolder <> "") Then
             ToolStripProgressBar1.Maximum = 100
             ToolStripProgressBar1.Value = 0

@@ -50,10 +50,7 @@ Partial Friend Class Form1
                 ' No existing row was matched, so the change is logged as a new row.
                 If modified_done = 0 Then
                     icount = DataGridView1.Rows.Add(action, location, Now)
-                    ' The last row, the new-row line: Mono's GetLastRow(None) matches no row and gives -1.
-                    Dim IntResult As Integer = DataGridView1.RowCount - 1
-                    Dim Index As Integer = CInt(IntResult.ToString())
-                    DataGridView1.Rows(Index - 1).DefaultCellStyle.BackColor = Color.GreenYellow
+                    DataGridView1.Rows(icount).DefaultCellStyle.BackColor = Color.GreenYellow
                     Application.DoEvents()
                     update_count(icount, UCase(action))
                 End If

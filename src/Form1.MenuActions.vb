@@ -40,12 +40,10 @@ Partial Friend Class Form1
         Dim fn
         Dim item As Object
 
-        Dim copied_items As Integer
         Dim disp_path As String
 
         disp_path = ""
         file_path = ""
-        copied_items = 0
 
         Dim outputpath = ""
         If FolderBrowserDialog1.ShowDialog() = DialogResult.OK Then outputpath = FolderBrowserDialog1.SelectedPath.ToString
@@ -72,7 +70,7 @@ Partial Friend Class Form1
                 Next
                 ' Position of the last "\" in the full path. For "C:\proj\src\a.txt" that is 12,
                 ' so the name is taken from position 13 for 5 characters, giving "a.txt".
-                fn = InStrRev(CStr(item), IO.Path.DirectorySeparatorChar)
+                fn = InStrRev(item, IO.Path.DirectorySeparatorChar)
 
                 ' CreateDirectory also creates any missing parent folders, which keeps the source
                 ' subfolder layout.
@@ -81,13 +79,12 @@ Partial Friend Class Form1
                 fn = Mid(item, fn, Len(item) - fn + 1)
                 ' File.Copy does not overwrite, so a file already present in the target is not
                 ' replaced.
-                IO.File.Copy(CStr(item), outputpath & "\" & disp_path & fn)
+                IO.File.Copy(item, outputpath & "\" & disp_path & fn)
 
                 showmessage("Copying " & outputpath & "\" & disp_path & fn & "...")
                 ' Lets the progress bar and status message repaint while the loop runs on the UI
                 ' thread.
                 Application.DoEvents()
-                copied_items = copied_items + 1
             Next
             MsgBox("Done!")
 

@@ -20,8 +20,6 @@ Partial Class Form1
 
         If Global_Tracking_Status = "R" Then
 
-            Dim currentProc As System.Diagnostics.Process = System.Diagnostics.Process.GetCurrentProcess
-            Dim i As Object
             Dim x As Object
 
             Dim running As System.Diagnostics.Process() = Nothing

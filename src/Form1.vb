@@ -17,9 +17,9 @@ Partial Friend Class Form1
     ''' GetValue returns Nothing when the key or the value is missing, so these three fields can be
     ''' Nothing rather than "". Callers must check for that before using string members.
     ''' </summary>
-    Dim Difftracker_Version As String = CType(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_Version", Nothing), String)
-    Dim Difftracker_Revision_Code As String = CType(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_Revision_Code", Nothing), String)
-    Dim Difftracker_File_Extension As String = CType(My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_File_Extension", Nothing), String)
+    Dim Difftracker_Version As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_Version", Nothing)
+    Dim Difftracker_Revision_Code As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_Revision_Code", Nothing)
+    Dim Difftracker_File_Extension As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\QUARAVEL\Difftracker\Preferences\UserData", "Difftracker_File_Extension", Nothing)
     ''' <summary>
     ''' Without an As clause, the type follows the initializer only when Option Infer is on.
     ''' Otherwise this and the similar fields below are Object.

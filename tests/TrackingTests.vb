@@ -19,9 +19,9 @@ Public Class TrackingTests
         Return Nothing
     End Function
 
-    ''' <summary>The tab texts, their counts raised by added.</summary>
+    ''' <summary>The tab texts, their counts raised by added; read on the form's thread.</summary>
     Private Function Counts(Optional ByVal added As Integer = 0) As String()
-        Return p.OnUi(Function() {f.TabPage3.Text, f.TabPage4.Text, f.TabPage5.Text, f.TabPage6.Text}).Select(Function(t) (CInt(t.Split(":"c)(0)) + added) & ":" & t.Split(":"c)(1)).ToArray()
+        Return {f.TabPage3.Text, f.TabPage4.Text, f.TabPage5.Text, f.TabPage6.Text}.Select(Function(t) (CInt(t.Split(":"c)(0)) + added) & ":" & t.Split(":"c)(1)).ToArray()
     End Function
 
     Private Sub Enter(ByVal box As Control)
@@ -33,7 +33,7 @@ Public Class TrackingTests
         Dim dir As String = ProgramFixture.NewFolder()
         Dim old As String = ProgramFixture.MakeFile(dir, "m.txt")
         ProgramFixture.MakeFile(dir, "r2.txt")
-        Dim expected As String() = Counts(1)
+        Dim expected As String() = p.OnUi(Function() Counts(1))
         p.StartTracking(dir)
 
         ProgramFixture.MakeFile(dir, "c.txt")
@@ -53,7 +53,9 @@ Public Class TrackingTests
         File.Delete(d)
         Assert.True(p.WaitUntil(Function() Row(".../d.txt") = "Deleted/Red"), "step 6")
 
-        Assert.Equal(expected, Counts())
+        ' A handler's DoEvents can run the steps above before that handler counts its row.
+        p.WaitUntil(Function() Counts().SequenceEqual(expected))
+        Assert.Equal(expected, p.OnUi(Function() Counts()))
         Assert.Equal("Transfer Queue : 3", p.OnUi(Function() f.Label1.Text))
 
         ' Written in place, a new file raises a creation and a change: it joins the queue once.

@@ -214,12 +214,12 @@ Partial Class Form1
     End Sub
 
     ''' <summary>
-    ''' Key code 13 is Enter. Each list has a form box and a tray menu box; pressing Enter in either
+    ''' Each list has a form box and a tray menu box; pressing Enter in either
     ''' one pads it and copies it to its partner (exclude_app with box 1, excludelist with 2,
     ''' permitlist with 3, TextBox1 with 4).
     ''' </summary>
     Private Sub exclude_app_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles exclude_app.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             exclude_app.Text = pad_semicolon(exclude_app.Text)
             ToolStripTextBox1.Text = exclude_app.Text
         End If
@@ -246,35 +246,35 @@ Partial Class Form1
 
     End Function
     Private Sub ToolStripTextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox1.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             ToolStripTextBox1.Text = pad_semicolon(ToolStripTextBox1.Text)
             exclude_app.Text = ToolStripTextBox1.Text
         End If
     End Sub
 
     Private Sub excludelist_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles excludelist.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             excludelist.Text = pad_semicolon(excludelist.Text)
             ToolStripTextBox2.Text = excludelist.Text
         End If
     End Sub
 
     Private Sub ToolStripTextBox2_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox2.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             ToolStripTextBox2.Text = pad_semicolon(ToolStripTextBox2.Text)
             excludelist.Text = ToolStripTextBox2.Text
         End If
     End Sub
 
     Private Sub permitlist_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles permitlist.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             permitlist.Text = pad_semicolon(permitlist.Text)
             ToolStripTextBox3.Text = permitlist.Text
         End If
     End Sub
 
     Private Sub ToolStripTextBox3_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox3.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             ToolStripTextBox3.Text = pad_semicolon(ToolStripTextBox3.Text)
             permitlist.Text = ToolStripTextBox3.Text
         End If
@@ -285,14 +285,14 @@ Partial Class Form1
     End Sub
 
     Private Sub ToolStripTextBox4_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ToolStripTextBox4.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             ToolStripTextBox4.Text = pad_semicolon(ToolStripTextBox4.Text)
             TextBox1.Text = ToolStripTextBox4.Text
         End If
     End Sub
 
     Private Sub TextBox1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBox1.KeyPress
-        If Asc(e.KeyChar.ToString) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             TextBox1.Text = pad_semicolon(TextBox1.Text)
             ToolStripTextBox4.Text = TextBox1.Text
         End If

@@ -186,9 +186,9 @@ Partial Class Form1
         ' touching the status strip.
         If StatusStrip1.InvokeRequired Then
             Dim d As New showmessage_callback(AddressOf showmessage)
-            Me.Invoke(d, New Object() {[txtstr]})
+            Me.Invoke(d, New Object() {txtstr})
         Else
-            StatusStrip1.Items(1).Text = [txtstr]
+            ToolStripStatusLabel1.Text = txtstr
             StatusStrip1.Refresh()
         End If
 

@@ -67,7 +67,7 @@ Public Class DiffServerTests
     <Fact>
     Public Sub ConnectListsProjectsAndSavesTheServer()
         Connect("wrong")
-        Assert.StartsWith("530", p.OnUi(Function() f.StatusStrip1.Items(1).Text))
+        Assert.StartsWith("530", p.OnUi(Function() f.ToolStripStatusLabel1.Text))
 
         p.OnUi(Sub()
                    f.ftp_pass.Text = "secret"
@@ -107,7 +107,7 @@ Public Class DiffServerTests
                    End Sub)
             Dim version As String = Path.Combine(root, "projA", If(chosen = "1", "1", next_version.ToString()))
             next_version += 1
-            Assert.Equal("Transfer completed.", p.OnUi(Function() f.StatusStrip1.Items(1).Text))
+            Assert.Equal("Transfer completed.", p.OnUi(Function() f.ToolStripStatusLabel1.Text))
             Assert.Equal("a.c", File.ReadAllText(Path.Combine(version, "s1", "a.c")))
             Assert.Equal("b.h", File.ReadAllText(Path.Combine(version, "s2", "b.h")))
         Next
@@ -117,6 +117,6 @@ Public Class DiffServerTests
     Public Sub DisconnectClosesTheConnection()
         Connect("secret")
         p.OnUi(Sub() f.Button9.PerformClick())
-        Assert.Equal({"DiffServer Config", "Disconnected from server!"}, p.OnUi(Function() {f.TabPage8.Text, f.StatusStrip1.Items(1).Text}))
+        Assert.Equal({"DiffServer Config", "Disconnected from server!"}, p.OnUi(Function() {f.TabPage8.Text, f.ToolStripStatusLabel1.Text}))
     End Sub
 End Class

@@ -25,7 +25,7 @@ Public Class TrackingTests
     End Function
 
     Private Sub Enter(ByVal box As Control)
-        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ChrW(13))})
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {New KeyPressEventArgs(ControlChars.Cr)})
     End Sub
 
     <Fact>

@@ -13,8 +13,8 @@ Partial Friend Class Form1
     Public Sub diffstore_remove(sourcefile, targetfolder, dosavedelete)
         Dim target_folderonly As String
         Dim target_dir As String
-        Dim sourcefile_file
-        Dim sourcefile_ext
+        Dim sourcefile_pos
+        Dim sourcefile_name
         Dim source_file
         Dim targetdir
 
@@ -35,7 +35,7 @@ Partial Friend Class Form1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
+            sourcefile_pos = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try
@@ -53,14 +53,14 @@ Partial Friend Class Form1
                 End Try
             End If
             'Constructing file and path, compensation for length
-            If (sourcefile_file > 0) Then
+            If (sourcefile_pos > 0) Then
                 ' Steps past the last backslash. In "C:\src\a.c" it sits at position 7, so the
                 ' name starts at 8 and Mid takes 10 - 8 + 1 = 3 characters, "a.c".
-                sourcefile_file = sourcefile_file + 1
+                sourcefile_pos = sourcefile_pos + 1
             End If
-            sourcefile_ext = Mid(source_file, sourcefile_file, (Len(source_file) - sourcefile_file + 1))
+            sourcefile_name = Mid(source_file, sourcefile_pos, (Len(source_file) - sourcefile_pos + 1))
             'check if it is copyable
-            If (File.Exists(targetfolder & "\" & target_folderonly & sourcefile_ext)) Then
+            If (File.Exists(targetfolder & "\" & target_folderonly & sourcefile_name)) Then
                 If dosavedelete Then
                     Dim Dat As Date = Now         ' create date pattern                                         
                     Dim dat_str As String
@@ -71,16 +71,16 @@ Partial Friend Class Form1
                     Dim file_n As String
                     ' With the default settings the name reads "DT1;r1;<date
                     ' fields>;D;a.c;a.c;.dsf". The "D" field marks a removal copy.
-                    file_n = Difftracker_Version + ";" + Difftracker_Revision_Code + "1" + ";" + dat_str + ";D;" & sourcefile_ext & ";" & sourcefile_ext & ";" & Difftracker_File_Extension
+                    file_n = Difftracker_Version + ";" + Difftracker_Revision_Code + "1" + ";" + dat_str + ";D;" & sourcefile_name & ";" & sourcefile_name & ";" & Difftracker_File_Extension
 
                     Try
-                        showmessage("SafeDelete " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
+                        showmessage("SafeDelete " & targetfolder & "\" & target_folderonly & sourcefile_name & "... ")
                         ' The source is already gone, so the store copy is what is kept. The copy
                         ' comes before the delete, so if the copy throws, the delete is skipped
                         ' and the plain store copy stays. Overwrite is on, so a repeat within the
                         ' same stamp replaces the earlier marked copy.
-                        File.Copy(targetfolder & "\" & target_folderonly & sourcefile_ext, targetfolder & "\" & target_folderonly & file_n, True)
-                        File.Delete(targetfolder & "\" & target_folderonly & sourcefile_ext)
+                        File.Copy(targetfolder & "\" & target_folderonly & sourcefile_name, targetfolder & "\" & target_folderonly & file_n, True)
+                        File.Delete(targetfolder & "\" & target_folderonly & sourcefile_name)
                         ' The item leaves the list only on success. On failure it stays listed.
                         ListBox2.Items.Remove(source_file)
                         failed_status = "N"
@@ -119,8 +119,8 @@ Partial Friend Class Form1
     Public Sub DiffStore_Transfer(sourcefile, targetfolder, doversioning, dosavedelete)
         Dim target_folderonly As String
         Dim target_dir As String
-        Dim sourcefile_file
-        Dim sourcefile_ext
+        Dim sourcefile_pos
+        Dim sourcefile_name
         Dim source_file
         Dim targetdir
 
@@ -138,7 +138,7 @@ Partial Friend Class Form1
                 target_folderonly = target_folderonly & targetdir(i) & "\"
             Next i
             'Continue to struct the filename and its fullpath
-            sourcefile_file = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
+            sourcefile_pos = InStrRev(source_file, IO.Path.DirectorySeparatorChar, -1, vbTextCompare)
             'Replicate the sub folder structure
             If (Not (System.IO.Directory.Exists(targetfolder & target_folderonly))) Then
                 Try
@@ -153,12 +153,12 @@ Partial Friend Class Form1
                 End Try
             End If
             'Constructing file and path, compensation for length
-            If (sourcefile_file > 0) Then
-                sourcefile_file = sourcefile_file + 1
+            If (sourcefile_pos > 0) Then
+                sourcefile_pos = sourcefile_pos + 1
             End If
-            sourcefile_ext = Mid(source_file, sourcefile_file, (Len(source_file) - sourcefile_file + 1))
+            sourcefile_name = Mid(source_file, sourcefile_pos, (Len(source_file) - sourcefile_pos + 1))
             'check if you need to versioning the file
-            If (File.Exists(targetfolder & "\" & target_folderonly & sourcefile_ext)) Then
+            If (File.Exists(targetfolder & "\" & target_folderonly & sourcefile_name)) Then
                 ' Versioning must run before the overwrite below, or the previous store contents
                 ' are lost.
                 If doversioning Then
@@ -167,14 +167,14 @@ Partial Friend Class Form1
                     dat_str = Dat.ToString(datePatt)    ' Formate the output based on pattern                
                     dat_str = Replace(dat_str, " ", ";")
                     Dim file_n As String
-                    file_n = Difftracker_Version + ";" + Difftracker_Revision_Code + "1" + ";" + dat_str + ";M;" & sourcefile_ext & ";" & sourcefile_ext & ";" & Difftracker_File_Extension
+                    file_n = Difftracker_Version + ";" + Difftracker_Revision_Code + "1" + ";" + dat_str + ";M;" & sourcefile_name & ";" & sourcefile_name & ";" & Difftracker_File_Extension
 
                     Try
                         showmessage("Versioning:" & file_n)
                         ' No overwrite flag is passed. If a versioned name with the same stamp
                         ' exists, Copy throws and the failure is counted, but the overwrite below
                         ' still goes ahead.
-                        File.Copy(targetfolder & "\" & target_folderonly & sourcefile_ext, targetfolder & "\" & target_folderonly & file_n)
+                        File.Copy(targetfolder & "\" & target_folderonly & sourcefile_name, targetfolder & "\" & target_folderonly & file_n)
                         failed_status = "N"
                         showmessage("Done!")
                     Catch
@@ -186,9 +186,9 @@ Partial Friend Class Form1
 
                 Try
                     If (File.Exists(sourcefile)) Then
-                        showmessage("Copying " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
+                        showmessage("Copying " & targetfolder & "\" & target_folderonly & sourcefile_name & "... ")
                         ' Overwrite is on because the store copy is known to exist on this path.
-                        File.Copy(sourcefile, targetfolder & "\" & target_folderonly & sourcefile_ext, True)
+                        File.Copy(sourcefile, targetfolder & "\" & target_folderonly & sourcefile_name, True)
                         ListBox2.Items.Remove(source_file)
                         failed_status = "N"
                         showmessage("Done!")
@@ -207,8 +207,8 @@ Partial Friend Class Form1
                 ' straight in.
                 Try
                     If (File.Exists(sourcefile)) Then
-                        File.Copy(sourcefile, targetfolder & "\" & target_folderonly & sourcefile_ext, True)
-                        showmessage("Copying " & targetfolder & "\" & target_folderonly & sourcefile_ext & "... ")
+                        File.Copy(sourcefile, targetfolder & "\" & target_folderonly & sourcefile_name, True)
+                        showmessage("Copying " & targetfolder & "\" & target_folderonly & sourcefile_name & "... ")
                         ListBox2.Items.Remove(source_file)
                     Else
                         showmessage("SKIP:" & sourcefile)

@@ -113,7 +113,7 @@ Partial Friend Class Form1
     End Sub
 
 
-    Private Sub TabPage8_(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage8.GotFocus
+    Private Sub TabPage8_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage8.GotFocus
         MsgBox("ok")
 
     End Sub

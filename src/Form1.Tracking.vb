@@ -66,10 +66,10 @@ Partial Class Form1
                 running = System.Diagnostics.Process.GetProcessesByName("")
             End If
 
-            Dim a As String
+            Dim excluded_ext As String
             If filestr <> "" Then
                 Dim excludefiles
-                Dim ext As String
+                Dim wildcard As String
                 excludefiles = Split(pad_semicolon(excludelist.Text), ";")
                 ' An empty list splits into one element with UBound 0, so this check also keeps
                 ' the Substring below from running on empty text, where Len - 1 would be -1.
@@ -78,14 +78,14 @@ Partial Class Form1
                         excludelist.Text = excludelist.Text + ";"
                     End If
                     For x = 0 To UBound(excludefiles) - 1
-                        ext = Mid(excludefiles(x).ToString, 1, 2)
-                        a = getext(excludefiles(x).ToString)
-                        If ext = "*." Then
+                        wildcard = Mid(excludefiles(x).ToString, 1, 2)
+                        excluded_ext = getext(excludefiles(x).ToString)
+                        If wildcard = "*." Then
                             ' This is a substring search of the file's extension inside the
                             ' entry's extension, not an equality test. With "*.obj", a file
                             ' "x.obj" matches, and so does "x.o", because ".o" occurs inside
                             ' ".obj". A file with no extension matches no entry.
-                            If getext(filestr) <> "" AndAlso InStrRev(a, getext(filestr)) <> 0 Then
+                            If getext(filestr) <> "" AndAlso InStrRev(excluded_ext, getext(filestr)) <> 0 Then
                                 TrackerStatus = "P"
                             End If
                         End If
@@ -97,21 +97,21 @@ Partial Class Form1
 
             If filestr <> "" Then
                 Dim permitfiles
-                Dim ext As String
-                Dim b As String
+                Dim wildcard As String
+                Dim permitted_ext As String
                 permitfiles = Split(pad_semicolon(permitlist.Text), ";")
                 If UBound(permitfiles) <> 0 Then
                     If permitlist.Text.Substring(Len(permitlist.Text) - 1, 1) <> ";" Then
                         permitlist.Text = permitlist.Text + ";"
                     End If
                     For x = 0 To UBound(permitfiles) - 1
-                        ext = Mid(permitfiles(x).ToString, 1, 2)
-                        b = getext(permitfiles(x).ToString)
-                        If ext = "*." Then
+                        wildcard = Mid(permitfiles(x).ToString, 1, 2)
+                        permitted_ext = getext(permitfiles(x).ToString)
+                        If wildcard = "*." Then
                             ' The permit pass runs after the process check and the exclude pass,
                             ' so a matching permit entry sets "R" again and wins over both a
                             ' running build process and an exclude match.
-                            If getext(filestr) <> "" AndAlso InStrRev(b, getext(filestr)) <> 0 Then
+                            If getext(filestr) <> "" AndAlso InStrRev(permitted_ext, getext(filestr)) <> 0 Then
                                 TrackerStatus = "R"
                             End If
                         End If
